@@ -18,7 +18,7 @@ Public Class Svc420107K01P02V01
         Dim sql As StringBuilder = New StringBuilder '実行SQL
         Dim paramsQuery As PreparedQuery = Nothing '実行するクエリオブジェクト
         If (condition.Rows.Count > 0) Then '検索条件がある場合
-            condition1 = condition(0)
+            condition1 = condition.Rows(0)
         End If
 
         'SQL文生成
