@@ -96,6 +96,25 @@ Public Class MenuSession
         Return menu.DropDownItems.Cast(Of ToolStripItem).ToList()
     End Function
 
+    ''' <summary>What xdg-open was asked to open since the last call (BROWSER is pointed at a recorder).</summary>
+    Public Shared Function Opened(ByVal count As Integer) As List(Of String)
+        Dim log As String = Path.Combine(Application.StartupPath, "opened.txt")
+        If Environment.GetEnvironmentVariable("BROWSER") Is Nothing Then
+            Dim recorder As String = Path.Combine(Application.StartupPath, "browser.sh")
+            File.WriteAllText(recorder, "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & log & """" & vbLf)
+            Shell("chmod +x """ & recorder & """", AppWinStyle.Hide, True)
+            Environment.SetEnvironmentVariable("BROWSER", recorder)
+        End If
+        Dim lines As New List(Of String)
+        For i As Integer = 1 To 50
+            If File.Exists(log) Then lines = File.ReadAllLines(log).ToList()
+            If lines.Count >= count Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        File.Delete(log)
+        Return lines
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Dialogs.Dispose()
         Form.Dispose()
