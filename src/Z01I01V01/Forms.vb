@@ -83,6 +83,22 @@ Namespace Z01I01V01.Forms
             MyBase.OnLoad(e)
         End Sub
 
+        Private _closing As Boolean
+
+        ''' <summary>
+        ''' FormClosing is raised once at a time: Mono's Application.Exit, called from a FormClosing
+        ''' handler, raises it again on the same form and would recurse without end.
+        ''' </summary>
+        Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
+            If _closing Then Return
+            _closing = True
+            Try
+                MyBase.OnFormClosing(e)
+            Finally
+                _closing = False
+            End Try
+        End Sub
+
         Public Overridable Function ProcessWithWaitingForm(ByVal argWaitingForm As WaitingForm) As Boolean
             Return True
         End Function
