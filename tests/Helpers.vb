@@ -28,7 +28,9 @@ Public Class DialogDriver
                 f.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
             ElseIf OnForm IsNot Nothing AndAlso Not TypeOf f Is jp.pelrora.LabelPrintClient.Z01I01V01.WaitingForm Then
                 _handled.Add(f)
-                OnForm(f)
+                ' Mono fires no tick while one runs: the window is answered outside it, so that
+                ' message boxes it opens are answered too.
+                f.BeginInvoke(OnForm, f)
             End If
         Next
     End Sub

@@ -2,7 +2,7 @@
 '   GET  /version   answers the newest version it was started with.
 '   POST /software  stores the information file sent (its name in X-File-Name) in its folder and
 '                   answers "ReturnCD=<code>" and "ErrorInfo=<text>" lines: 0000 when stored,
-'                   9001 for an empty file, 9002 for a missing name.
+'                   9001 for an empty file, 9002 for a missing name, 9003 when it can't store it.
 ' Start: mono CenterStub.exe <port> <newest version> <folder>
 Imports System.IO
 Imports System.Net
@@ -62,7 +62,11 @@ Public Class CenterServer
         request.InputStream.CopyTo(body)
         If name = String.Empty Then Return "ReturnCD=9002" & vbLf & "ErrorInfo=ファイル名がありません。"
         If body.Length = 0 Then Return "ReturnCD=9001" & vbLf & "ErrorInfo=送信されたファイル " & name & " が空です。"
-        File.WriteAllBytes(Path.Combine(folder, name), body.ToArray())
+        Try
+            File.WriteAllBytes(Path.Combine(folder, name), body.ToArray())
+        Catch ex As IOException
+            Return "ReturnCD=9003" & vbLf & "ErrorInfo=受信したファイルを保存できませんでした。"
+        End Try
         Return "ReturnCD=0000" & vbLf & "ErrorInfo="
     End Function
 
