@@ -63,7 +63,7 @@ Public Class ExitTests
     End Sub
 
     <Fact>
-    Public Sub DataLessExitAsksOnceAndNoKeepsTheMenu()
+    Public Sub DataLessExitWaitsForAReceiveAsksOnceAndNoKeepsTheMenu()
         Using menu As New MenuSession
             jp.pelrora.LabelPrintClient.Z01I01V01.Configuration.SystemContext.SysInfo.DataLessFlg = "1"
             menu.Dialogs.Answers.Enqueue(DialogResult.No)
@@ -72,7 +72,12 @@ Public Class ExitTests
             Assert.Equal(2, Remaining("T070DpcPlnTrxHer_1").Length)
             menu.Dialogs.Answers.Enqueue(DialogResult.Cancel)
             menu.Dialogs.Answers.Enqueue(DialogResult.Yes)
+            Dim receive As New Threading.Thread(Sub() jp.pelrora.LabelPrintClient.Z01I01V01.SubKanshiMsgForm.Execute(Sub() Threading.Thread.Sleep(1500)))
+            receive.Start()
+            Threading.Thread.Sleep(100)
+            Dim clock As Stopwatch = Stopwatch.StartNew()
             menu.Button("終了").PerformClick()
+            Assert.True(clock.ElapsedMilliseconds >= 1300, "終了 waits while a shipping-destination receive runs")
             Assert.Equal({"明細のない配達予定データを削除して終了します。よろしいですか？", "バックアップを実行します。よろしいですか？", "明細のない配達予定データを削除して終了します。よろしいですか？"}, menu.Dialogs.Messages)
             Assert.True(menu.Form.IsDisposed)
         End Using

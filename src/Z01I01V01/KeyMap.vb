@@ -2,7 +2,7 @@ Namespace Z01I01V01
 
     Public Class KeyMap
 
-        ''' <summary>"Ctrl", "Shift", "Alt", a letter, a digit or a key name such as "F5"; "" is no key.</summary>
+        ''' <summary>"Ctrl", "Shift", "Alt", a letter or a key name such as "F5"; "" is no key.</summary>
         Public Shared Function GetKeyCode(ByVal name As String) As Keys
             Select Case name.Trim().ToUpper()
                 Case ""
@@ -14,9 +14,6 @@ Namespace Z01I01V01
                 Case "ALT"
                     Return Keys.Alt
             End Select
-            If name.Trim().Length = 1 AndAlso Char.IsDigit(name.Trim()(0)) Then
-                Return CType([Enum].Parse(GetType(Keys), "D" & name.Trim()), Keys)
-            End If
             Return CType([Enum].Parse(GetType(Keys), name.Trim(), True), Keys)
         End Function
 
