@@ -12,22 +12,24 @@ Namespace Z01I01V01.Entity
 
         Friend Function Fill(ByVal dAccess As DataAccess, ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
             Dim dt As New DataTable
-            Using query As PreparedQuery = If(dAccess, DataAccess.GetInstance).CreatePreparedQuery(sql)
-                For i As Integer = 0 To values.Length - 1
-                    query.AddParameter("@p" & i, values(i))
-                Next
+            Using query As PreparedQuery = Prepare(If(dAccess, DataAccess.GetInstance), sql, values)
                 query.Fill(dt)
             End Using
             Return dt
         End Function
 
         Friend Function Execute(ByVal sql As String, ByVal ParamArray values() As Object) As Integer
-            Using query As PreparedQuery = DataAccess.GetInstance.CreatePreparedQuery(sql)
-                For i As Integer = 0 To values.Length - 1
-                    query.AddParameter("@p" & i, values(i))
-                Next
+            Using query As PreparedQuery = Prepare(DataAccess.GetInstance, sql, values)
                 Return query.ExecuteNoQuery()
             End Using
+        End Function
+
+        Private Function Prepare(ByVal dAccess As DataAccess, ByVal sql As String, ByVal values() As Object) As PreparedQuery
+            Dim query As PreparedQuery = dAccess.CreatePreparedQuery(sql)
+            For i As Integer = 0 To values.Length - 1
+                query.AddParameter("@p" & i, values(i))
+            Next
+            Return query
         End Function
 
         ''' <summary>The first row, or Nothing.</summary>
