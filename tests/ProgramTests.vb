@@ -21,7 +21,7 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub ProgramNeedsAUserAndARightClassName()
-        Using menu As New MenuSession
+        Using menu As New MenuSession("INSERT INTO T070MenuSetting VALUES ('TOP',0,'0','','grp3',1,'起動設定@1誤り','','True','Status','E','420107M02P01V01','jp.pelrora.LabelPrintClient.M02P01V01.NoSuchForm','0','','')")
             Dim opened As Integer = 0
             menu.Dialogs.OnForm = Sub(f)
                                       opened += 1

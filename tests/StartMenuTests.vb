@@ -5,7 +5,7 @@ Public Class StartMenuTests
 
     <Fact>
     Public Sub StartShowsMemberGroupUsersButtonsAndMenus()
-        Using menu As New MenuSession
+        Using menu As New MenuSession("INSERT INTO T070MenuSetting VALUES ('TOP',0,'0','','grp3',3,'利用不可','','False','Delete','M','','','','','Web')")
             Assert.Equal("M00000001", menu.Form.lblMemberNM.Text)
             Assert.Equal("本社出荷グループ", menu.Form.lblGroupNM.Text)
             Assert.True(menu.Form.lblGroupNM.Visible)
@@ -74,7 +74,7 @@ Public Class StartMenuTests
 
     <Fact>
     Public Sub ActionsNeedAUserAndAKnownMethod()
-        Using menu As New MenuSession
+        Using menu As New MenuSession("INSERT INTO T070MenuSetting VALUES ('TOP',0,'0','','grp3',2,'未登録@1処理','','True','処理','M','','','','','NoSuchMethod')")
             menu.Button("ユーザー@1再読込").PerformClick()
             menu.ChooseUser("U001")
             menu.Button("未登録@1処理").PerformClick()
