@@ -826,10 +826,10 @@ Public Class Frm420107K01P02V01
             Throw New Exception("htmlファイル作成失敗。" & ex.Message)
         Finally
 
-            temp.Close()
-            dest.Close()
-            templateFile.Close()
-            destFile.Close()
+            If Not temp Is Nothing Then temp.Close()
+            If Not dest Is Nothing Then dest.Close()
+            If Not templateFile Is Nothing Then templateFile.Close()
+            If Not destFile Is Nothing Then destFile.Close()
 
         End Try
 
@@ -1018,12 +1018,19 @@ Public Class Frm420107K01P02V01
     Private Sub ProcessSubMenu(ByVal sender As Object, ByVal e As EventArgs)
         Try
             ' grp2 and grp3 are emptied before the new level is built. grp1 is emptied only when
-            ' returning to level "0", because that rebuild adds grp1's buttons again.
+            ' returning to level "0", because that rebuild adds grp1's buttons again. The removed
+            ' buttons are disposed.
+            For Each removed As Control In grp2.Controls.Cast(Of Control).Concat(grp3.Controls.Cast(Of Control)).ToList()
+                removed.Dispose()
+            Next
             grp2.Controls.Clear()
             grp3.Controls.Clear()
             If sender.GetType.Equals(GetType(FunctionButton)) Then
                 Dim btn As FunctionButton = sender
                 If btn.Method = "0" Then
+                    For Each removed As Control In grp1.Controls.Cast(Of Control).ToList()
+                        removed.Dispose()
+                    Next
                     grp1.Controls.Clear()
                 End If
 
@@ -1093,6 +1100,8 @@ Public Class Frm420107K01P02V01
 
         Catch ex As Exception
 
+            MessageBox.Show("例外が発生しました。起動用設定値を確認してください。", "エラー")
+
         End Try
 
     End Sub
@@ -1154,6 +1163,8 @@ Public Class Frm420107K01P02V01
 
         Catch ex As Exception
 
+            ' The form may have been hidden for the program, so it is shown again.
+            Me.Show()
             MessageBox.Show("例外が発生しました。起動用設定値を確認してください。", "エラー")
 
         End Try
@@ -1746,7 +1757,7 @@ Public Class Frm420107K01P02V01
 
             ' These DELETE statements carry no WHERE clause, so every row of the five tables is
             ' removed, for every member and group, customer master included. All five run in one
-            ' transaction. Any failure rolls all of them back without a message.
+            ' transaction. Any failure rolls all of them back and shows the error.
             Try
                 Call PhysicalDelete_PostalPC("T070DpcPlnTrxHer_1", dataAccess)
                 Call PhysicalDelete_PostalPC("T070DpcPlnTrxHer_2", dataAccess)
@@ -1756,6 +1767,7 @@ Public Class Frm420107K01P02V01
                 dataAccess.Commit()
             Catch ex As Exception
                 dataAccess.Rollback()
+                Z01I01V01.Utility.WriteErrLog.WriteErrLog(ex, True)
                 Exit Sub
             End Try
         End Using

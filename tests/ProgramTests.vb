@@ -33,6 +33,16 @@ Public Class ProgramTests
             Assert.Equal(0, opened)
             Assert.Equal({"ユーザーを選択してください。", "例外が発生しました。起動用設定値を確認してください。"}, menu.Dialogs.Messages)
             Assert.True(menu.Form.Visible)
+
+            ' The user list can't be reloaded after the program: the menu comes back with the message.
+            menu.Dialogs.OnForm = Sub(f)
+                                      MenuSession.Execute("ALTER TABLE T070UsrLinMst RENAME TO T070UsrLinMst_x")
+                                      f.Close()
+                                  End Sub
+            menu.Button("送り状発行").PerformClick()
+            Assert.Equal(3, menu.Dialogs.Messages.Count)
+            Assert.Equal("例外が発生しました。起動用設定値を確認してください。", menu.Dialogs.Messages.Last())
+            Assert.True(menu.Form.Visible)
         End Using
     End Sub
 
