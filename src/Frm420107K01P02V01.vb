@@ -1019,8 +1019,9 @@ Public Class Frm420107K01P02V01
         Try
             ' grp2 and grp3 are emptied before the new level is built. grp1 is emptied only when
             ' returning to level "0", because that rebuild adds grp1's buttons again. The removed
-            ' buttons are disposed.
-            For Each removed As Control In grp2.Controls.Cast(Of Control).Concat(grp3.Controls.Cast(Of Control)).ToList()
+            ' buttons are disposed with their icons.
+            For Each removed As FunctionButton In grp2.Controls.Cast(Of FunctionButton).Concat(grp3.Controls.Cast(Of FunctionButton)).ToList()
+                If removed.Image IsNot Nothing Then removed.Image.Dispose()
                 removed.Dispose()
             Next
             grp2.Controls.Clear()
@@ -1028,7 +1029,8 @@ Public Class Frm420107K01P02V01
             If sender.GetType.Equals(GetType(FunctionButton)) Then
                 Dim btn As FunctionButton = sender
                 If btn.Method = "0" Then
-                    For Each removed As Control In grp1.Controls.Cast(Of Control).ToList()
+                    For Each removed As FunctionButton In grp1.Controls.Cast(Of FunctionButton).ToList()
+                        If removed.Image IsNot Nothing Then removed.Image.Dispose()
                         removed.Dispose()
                     Next
                     grp1.Controls.Clear()
