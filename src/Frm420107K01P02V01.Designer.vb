@@ -76,7 +76,7 @@ Partial Class Frm420107K01P02V01
         '
         Me.cmbUser.BackColor = System.Drawing.Color.White
         Me.cmbUser.BgColor = System.Drawing.Color.White
-        Me.cmbUser.CanCustomilze = True
+        Me.cmbUser.CanCustomize = True
         Me.cmbUser.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbUser.DropDownWidth = 260
         Me.cmbUser.FocusColor = System.Drawing.Color.LightBlue

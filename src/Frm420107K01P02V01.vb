@@ -114,7 +114,7 @@ Public Class Frm420107K01P02V01
         lblRiyoKiyakuPage.ForeColor = Color.Blue
         AddHandler lblRiyoKiyakuPage.MouseMove, AddressOf lblRiyoKiyakuPage_MouseMove
         AddHandler lblRiyoKiyakuPage.MouseClick, AddressOf lblRiyoKiyakuPage_MouseDown
-        AddHandler lblRiyoKiyakuPage.MouseLeave, AddressOf blRiyoKiyakuPage_MouseLeave
+        AddHandler lblRiyoKiyakuPage.MouseLeave, AddressOf lblRiyoKiyakuPage_MouseLeave
 
         'ボタン描画
         InitializeButtons()
@@ -179,7 +179,7 @@ Public Class Frm420107K01P02V01
 
     End Sub
 
-    Public Overrides Function ProcessWithWaitingForm(ByVal argWtingForm As Z01I01V01.WaitingForm, ByVal switch As String) As Boolean
+    Public Overrides Function ProcessWithWaitingForm(ByVal argWaitingForm As Z01I01V01.WaitingForm, ByVal switch As String) As Boolean
 
         If switch.Equals("CompactDB") Then
             Dim strPath As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "RTBTOOL.exe")
@@ -208,8 +208,8 @@ Public Class Frm420107K01P02V01
             dicJyoken.Add("backup_path", backupPath) 'バックアップフォルダパス
             Z01I01V01.Biz.BizCommon.BackUpDatabase(dicJyoken, "END")
         ElseIf switch.Equals("SubKanshiMsgForm_ExecuteExists") Then
-            argWtingForm.SetCancelButtonEnabled(False)
-            argWtingForm.SetMessage("出荷先発行データ受信処理中．．．")
+            argWaitingForm.SetCancelButtonEnabled(False)
+            argWaitingForm.SetMessage("出荷先発行データ受信処理中．．．")
             ' Waits with no time limit, checking once a second. The cancel button is disabled, so
             ' the wait ends only when the receive finishes.
             Do While True
@@ -1424,16 +1424,16 @@ Public Class Frm420107K01P02V01
         ' FilePath is a public field because the send step reads it. OutputSysInfo sets it, and
         ' when it stays empty nothing is output.
         FilePath = String.Empty
-        Dim LogConntent As String = String.Empty
+        Dim LogContent As String = String.Empty
 
-        SystemContext.OutputSysInfo(FilePath, LogConntent)
+        SystemContext.OutputSysInfo(FilePath, LogContent)
         If FilePath = "" Then
             Exit Sub
         End If
 
         '処理ログ出力
-        If LogConntent <> "" Then
-            SystemContext.OutputLog(FilePath, LogConntent)
+        If LogContent <> "" Then
+            SystemContext.OutputLog(FilePath, LogContent)
         End If
 
         ' With env_kbn 1 the file name is only shown. Other environments may send the file to the
@@ -1441,8 +1441,8 @@ Public Class Frm420107K01P02V01
         If _EnvKbn = 1 Then
 
             '川上の時
-            If LogConntent <> "" Then
-                Dim path As New System.IO.FileInfo(LogConntent)
+            If LogContent <> "" Then
+                Dim path As New System.IO.FileInfo(LogContent)
                 '情報を表示する
                 MessageBox.Show(Z01I01V01.Utility.MessageManger.GetMessage("I0742010217", path.Name), "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
@@ -1450,8 +1450,8 @@ Public Class Frm420107K01P02V01
             '川下の時
             'ワニング情報を表示する
             Dim btnResult As Boolean = False
-            If LogConntent <> "" Then
-                Dim path As New System.IO.FileInfo(LogConntent)
+            If LogContent <> "" Then
+                Dim path As New System.IO.FileInfo(LogContent)
                 If MessageBox.Show(Z01I01V01.Utility.MessageManger.GetMessage("I0742010218", path.Name), "情報", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = Windows.Forms.DialogResult.OK Then
                     btnResult = True
                 End If
@@ -1879,7 +1879,7 @@ Public Class Frm420107K01P02V01
 
     End Sub
 
-    Private Sub blRiyoKiyakuPage_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lblRiyoKiyakuPage_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
         Cursor = Cursors.Default
     End Sub
 

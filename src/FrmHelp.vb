@@ -182,9 +182,9 @@ Public Class FrmHelp
 
             'Xml読込
             objXml.Load(VersionLoadPath)
-            Dim VersonList As Xml.XmlNodeList = objXml.GetElementsByTagName("ClientVersion")
+            Dim VersionList As Xml.XmlNodeList = objXml.GetElementsByTagName("ClientVersion")
 
-            lblVersion.Text = "Ver." & VersonList(0).InnerText.ToString
+            lblVersion.Text = "Ver." & VersionList(0).InnerText.ToString
         End If
 
     End Sub

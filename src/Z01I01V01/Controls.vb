@@ -23,7 +23,7 @@ Namespace Z01I01V01.Controls
 
         Public Property BgColor As Color
         Public Property FocusColor As Color
-        Public Property CanCustomilze As Boolean
+        Public Property CanCustomize As Boolean
         Public Property Group As String
         Public Property GuideText As String
         Public Property IsRequired As Boolean
