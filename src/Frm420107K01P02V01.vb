@@ -1036,7 +1036,7 @@ Public Class Frm420107K01P02V01
                     grp1.Controls.Clear()
                 End If
 
-                Me.InitializeButtons(btn.Method, (DirectCast(sender, FunctionButton)).Assembly)
+                Me.InitializeButtons(btn.Method, btn.Assembly)
                 If btn.Tag.Equals("N") Then
                     Me.lblMenuText.Text = Me.lblMenuText.Text & " ＞ " & btn.Text.Replace(vbCr, "").Replace(vbLf, "")
                 Else
@@ -1047,7 +1047,7 @@ Public Class Frm420107K01P02V01
             Else
                 Dim tsmem As ToolStripMenuItemEx = sender
 
-                Me.InitializeButtons(tsmem.Method, CType(sender, ToolStripMenuItemEx).Assembly)
+                Me.InitializeButtons(tsmem.Method, tsmem.Assembly)
                 If tsmem.Tag.Equals("N") Then
                     Me.lblMenuText.Text = Me.lblMenuText.Text & " ＞ " & tsmem.Text.Replace(vbCr, "").Replace(vbLf, "")
                 Else

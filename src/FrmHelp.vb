@@ -245,9 +245,9 @@ Public Class FrmHelp
         'SQLiteの場合、Ver.Verin.Verのミスマッチチェックで引っかかるため、
         '予めT070_VerInf.Verのがアップした後のバージョンに更新しておく
         Try
-            ' Only when SQLType is 0 is the stored version raised ahead of the update; any failure
+            ' Only with SQLite is the stored version raised ahead of the update; any failure
             ' is swallowed so the updater still starts.
-            If Z01I01V01.Configuration.SystemContext.SysInfo.SQLType = 0 Then
+            If Z01I01V01.Configuration.SystemContext.SysInfo.SQLType = Byd.Connection.SqlType.SQLite Then
                 Z01I01V01.Entity.T070VerInf.Upd01UpdateVer()
             End If
         Catch ex As Exception
